@@ -21,7 +21,7 @@ Public Class Form1
     End Sub
 
     Private Sub WebBrowser1_Navigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles WebBrowser1.Navigated
-        Me.Text() = WebBrowser1.DocumentTitle
+        Me.Text = WebBrowser1.DocumentTitle
         ComboBox_url.Text = WebBrowser1.Url.ToString
     End Sub
 
@@ -30,7 +30,7 @@ Public Class Form1
     End Sub
 
     Private Sub ComboBox_url_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox_url.KeyDown
-        If e.KeyCode() = Keys.Enter Then
+        If e.KeyCode = Keys.Enter Then
             WebBrowser1.Navigate(ComboBox_url.Text)
             ' Drops the oldest entry first so the list holds at most five; with five items, one is
             ' removed and one added. Repeated addresses are added again.
@@ -43,7 +43,7 @@ Public Class Form1
 
     Private Sub WebBrowser1_NewWindow(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles WebBrowser1.NewWindow
         ' Cancelling stops the control's own new window, so the page opens in a new Form1 instead.
-        e.Cancel() = True
+        e.Cancel = True
         ' The event arguments carry no address, so the status text current at the time of the
         ' request is used as the target.
         Dim url = WebBrowser1.StatusText
