@@ -47,8 +47,8 @@ Public Class Form1
         ' The event arguments carry no address, so the status text current at the time of the
         ' request is used as the target.
         Dim url = WebBrowser1.StatusText
-        Dim i = New Form1
-        i.Show()
-        i.WebBrowser1.Navigate(url)
+        Dim newWindow = New Form1
+        newWindow.Show()
+        newWindow.WebBrowser1.Navigate(url)
     End Sub
 End Class
